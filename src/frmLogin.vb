@@ -132,7 +132,7 @@ Friend Class frmLogin
             blnNeedToLaunchIE = False
         End If
 
-        frmTimer.DefInstance.lblTimeRemaining.Text = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lngminutes, frmTimer.DefInstance.lblTimeRemaining.Text)
+        frmTimer.DefInstance.lblTimeRemaining.Text = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lngminutes, CDate(frmTimer.DefInstance.lblTimeRemaining.Text))
         Me.fraSystemBusy.Visible = False
         frmTimer.DefInstance.tmKioskTimer.Enabled = True
 

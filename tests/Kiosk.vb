@@ -1,0 +1,114 @@
+' Test helper: runs the kiosk as its Main does, once for the whole run, on a UI thread of its
+' own, in the run folder that kiosk.sh prepares (KIOSK_RUN) with the coin meter's end of the pty
+' pair (METER), and lets the tests act on its forms on that thread.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Friend Module Kiosk
+    Private ReadOnly loaded As New ManualResetEventSlim
+    Private ReadOnly fromKiosk As New List(Of Byte)
+    Private meterEnd As FileStream
+
+    ' What the meter got and which programs were started while the kiosk started.
+    Public SentAtStart, StartedAtStart As String
+
+    Public Sub Start()
+        SyncLock loaded
+            If meterEnd IsNot Nothing Then Return
+            Directory.SetCurrentDirectory(Environment.GetEnvironmentVariable("KIOSK_RUN"))
+            meterEnd = New FileStream("METER", FileMode.Open, FileAccess.ReadWrite)
+            Dim listen As New Thread(AddressOf ReadMeter) With {.IsBackground = True}
+            listen.Start()
+            Dim ui As New Thread(Sub()
+                                     AddHandler Application.Idle, AddressOf FirstIdle
+                                     frmLogin.Main()
+                                 End Sub) With {.IsBackground = True}
+            ui.SetApartmentState(ApartmentState.STA)
+            ui.Start()
+            Assert.True(loaded.Wait(60000), "the login screen did not come up")
+            SentAtStart = SentToMeter(4)
+            StartedAtStart = Started()
+        End SyncLock
+    End Sub
+
+    Private Sub FirstIdle(ByVal sender As Object, ByVal e As EventArgs)
+        RemoveHandler Application.Idle, AddressOf FirstIdle
+        loaded.Set()
+    End Sub
+
+    Public Function Ui(Of T)(ByVal work As Func(Of T)) As T
+        Return DirectCast(frmLogin.DefInstance.Invoke(work), T)
+    End Function
+
+    Public Sub Ui(ByVal work As Action)
+        frmLogin.DefInstance.Invoke(work)
+    End Sub
+
+    ' Starts work on the UI thread without waiting for it, for work that opens a message box.
+    Public Sub Post(ByVal work As Action)
+        frmLogin.DefInstance.BeginInvoke(work)
+    End Sub
+
+    ' Raises an event of a control or timer as Windows Forms does, through its On<event> method.
+    Public Sub Raise(ByVal source As Object, ByVal eventName As String)
+        Ui(Sub() source.GetType().GetMethod("On" & eventName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(source, {EventArgs.Empty}))
+    End Sub
+
+    Public Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 10) As Boolean
+        Dim deadline As Date = Now.AddSeconds(seconds)
+        Do Until Ui(condition)
+            If Now > deadline Then Return False
+            Thread.Sleep(50)
+        Loop
+        Return True
+    End Function
+
+    ' Waits for a message box, presses its button and gives back the box's title.
+    Public Function Answer(ByVal button As String) As String
+        Dim box As Form = Nothing
+        Assert.True(SpinWait.SpinUntil(Function()
+                                           box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                                           Return box IsNot Nothing AndAlso box.Visible
+                                       End Function, 10000), "no message box came up")
+        Return DirectCast(box.Invoke(Function()
+                                         box.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
+                                         Return box.Text
+                                     End Function), String)
+    End Function
+
+    ' The coin meter: what the kiosk sent it since the last look, and coins put in.
+    Public Function SentToMeter(Optional ByVal expected As Integer = 1) As String
+        SpinWait.SpinUntil(Function()
+                               SyncLock fromKiosk
+                                   Return fromKiosk.Count >= expected
+                               End SyncLock
+                           End Function, 5000)
+        Thread.Sleep(200)
+        SyncLock fromKiosk
+            SentToMeter = String.Concat(fromKiosk.Select(Function(b) ChrW(b)))
+            fromKiosk.Clear()
+        End SyncLock
+    End Function
+
+    Public Sub FromMeter(ByVal ParamArray bytes() As Byte)
+        meterEnd.Write(bytes, 0, bytes.Length)
+        meterEnd.Flush()
+    End Sub
+
+    Private Sub ReadMeter()
+        Dim buffer(255) As Byte
+        Do
+            Dim count As Integer = meterEnd.Read(buffer, 0, buffer.Length)
+            SyncLock fromKiosk
+                fromKiosk.AddRange(buffer.Take(count))
+            End SyncLock
+        Loop
+    End Sub
+
+    ' The programs that the kiosk started since the last look (the program stand-in's record).
+    Public Function Started() As String
+        Thread.Sleep(300)
+        If Not File.Exists("started.log") Then Return ""
+        Started = File.ReadAllText("started.log")
+        File.Delete("started.log")
+    End Function
+End Module
