@@ -3,7 +3,9 @@
 # runs the tests (./kiosk.sh test) or starts the kiosk (./kiosk.sh start). The folder gets
 # what the kiosk needs from stubs/: an Xvfb display unless DISPLAY is set, the coin meter's pty
 # pair (the kiosk opens COM1, the meter's end is METER) and the program stand-in under each
-# name by which Mono's Shell looks up the Windows programs.
+# name by which Mono's Shell looks up the Windows programs. The start also runs the SQL Server
+# stand-in on 127.0.0.1,5252 with its data in run/stats.db, and a copy of the kiosk in run/kiosk
+# whose config points there; the tests start their own.
 set -euo pipefail
 top=$(cd "$(dirname "$0")" && pwd)
 dotnet build -nologo -v:q -clp:ErrorsOnly "$top/tests/KioskControl.Tests.vbproj"
@@ -27,7 +29,12 @@ done
 while [ ! -e METER ]; do sleep 0.1; done
 case "${1:-}" in
   test) mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
-          "$top/tests/bin/Debug/net48/KioskControl.Tests.exe" -noshadow ;;
-  start) mono "$top/src/bin/Debug/net48/KioskControl.exe" ;;
+          "$top/tests/bin/Debug/net48/KioskControl.Tests.exe" -noshadow ${XUNIT_ARGS:-};;
+  start)
+    mono "$top/stubs/SqlStandIn/bin/Debug/net48/SqlStandIn.exe" stats.db 5252 "$top/src/schema.sql" & pids+=($!)
+    until (echo > /dev/tcp/127.0.0.1/5252) 2>/dev/null; do sleep 0.2; done
+    rm -rf kiosk && cp -r "$top/src/bin/Debug/net48" kiosk
+    sed -i 's/Data Source=stats.example,5252/Data Source=127.0.0.1,5252/' kiosk/KioskControl.exe.config
+    mono kiosk/KioskControl.exe ;;
   *) echo "usage: $0 test|start" >&2; exit 2 ;;
 esac

@@ -18,7 +18,7 @@ Friend Class frmLogin
     Private mobjText As New StringBuilder
     Public strPassword As String
     Public blnCanClose As Boolean
-    Public conODBC As New SqlClient.SqlConnection("Initial Catalog = dorvedex; Data Source=stats.example,5252; User ID=DB_USER_PLACEHOLDER; password =DB_PASSWORD_PLACEHOLDER ;Connect Timeout=20")
+    Public conODBC As New SqlClient.SqlConnection(Configuration.ConfigurationManager.ConnectionStrings("stats").ConnectionString)
     Shared m_vb6FormDefInstance As frmLogin
     Shared m_InitializingDefInstance As Boolean
 

@@ -1,12 +1,15 @@
 ' Test helper: runs the kiosk as its Main does, once for the whole run, on a UI thread of its
 ' own, in the run folder that kiosk.sh prepares (KIOSK_RUN) with the coin meter's end of the pty
-' pair (METER), and lets the tests act on its forms on that thread.
+' pair (METER) and the SQL Server stand-in on the port of the tests' config, and lets the tests
+' act on its forms on that thread.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Friend Module Kiosk
     Private ReadOnly loaded As New ManualResetEventSlim
     Private ReadOnly fromKiosk As New List(Of Byte)
     Private meterEnd As FileStream
+    Private database As Process
+    Private Const statsFile As String = "test-stats.db"
 
     ' What the meter got and which programs were started while the kiosk started.
     Public SentAtStart, StartedAtStart As String
@@ -15,6 +18,9 @@ Friend Module Kiosk
         SyncLock loaded
             If meterEnd IsNot Nothing Then Return
             Directory.SetCurrentDirectory(Environment.GetEnvironmentVariable("KIOSK_RUN"))
+            File.Delete(statsFile)
+            StartDatabase()
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub(sender, e) StopDatabase()
             meterEnd = New FileStream("METER", FileMode.Open, FileAccess.ReadWrite)
             Dim listen As New Thread(AddressOf ReadMeter) With {.IsBackground = True}
             listen.Start()
@@ -29,6 +35,34 @@ Friend Module Kiosk
             StartedAtStart = Started()
         End SyncLock
     End Sub
+
+    Public Sub StartDatabase()
+        database = Process.Start(New ProcessStartInfo("mono", String.Join(" ", {
+            Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlStandIn.exe"), statsFile, "15252",
+            Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")})) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        database.StandardOutput.ReadLine()
+    End Sub
+
+    Public Sub StopDatabase()
+        database.Kill()
+        database.WaitForExit()
+    End Sub
+
+    ' Runs SQL on the stand-in's data file; gives back the first column of each row.
+    Public Function Stats(ByVal sql As String, ByVal ParamArray values() As Object) As List(Of String)
+        Stats = New List(Of String)
+        Using connection As New SqliteConnection("Data Source=" & statsFile), command As New SqliteCommand(sql, connection)
+            connection.Open()
+            For index As Integer = 0 To values.Length - 1
+                command.Parameters.AddWithValue("@" & index, values(index))
+            Next
+            Using reader As SqliteDataReader = command.ExecuteReader()
+                Do While reader.Read()
+                    Stats.Add(Convert.ToString(reader.GetValue(0)))
+                Loop
+            End Using
+        End Using
+    End Function
 
     Private Sub FirstIdle(ByVal sender As Object, ByVal e As EventArgs)
         RemoveHandler Application.Idle, AddressOf FirstIdle
@@ -61,6 +95,32 @@ Friend Module Kiosk
         Loop
         Return True
     End Function
+
+    ' The session window, made where the program makes it, on the UI thread.
+    Public Function Timer() As frmTimer
+        Return Ui(Function() frmTimer.DefInstance)
+    End Function
+
+    Public Function Remaining() As TimeSpan
+        Return TimeSpan.Parse(Ui(Function() frmTimer.DefInstance.lblTimeRemaining.Text))
+    End Function
+
+    ' Label4 double-click opens the PIN box; the PIN is typed and Ok pressed.
+    Public Sub EnterPin(ByVal pin As String)
+        Dim login As frmLogin = frmLogin.DefInstance
+        Raise(login.Label4, "DoubleClick")
+        Ui(Sub()
+               login.txtAdminPW.Text = pin
+               login.cmdAdminPW.PerformClick()
+           End Sub)
+    End Sub
+
+    ' Ends the session as its expiry does, back to the login screen.
+    Public Sub EndSession()
+        Dim session As frmTimer = Timer()
+        Ui(Sub() session.lblTimeRemaining.Text = "00:00:00")
+        Raise(session.tmKioskTimer, "Tick")
+    End Sub
 
     ' Waits for a message box, presses its button and gives back the box's title.
     Public Function Answer(ByVal button As String) As String

@@ -1,0 +1,59 @@
+Public Class DatabaseTests
+    Private ReadOnly login As frmLogin
+
+    Public Sub New()
+        Kiosk.Start()
+        login = frmLogin.DefInstance
+    End Sub
+
+    <Fact>
+    Public Sub SplashTickLogsTheBootAndHidesTheBusyPanel()
+        Assert.True(WaitFor(Function() Not login.tmWaitSplash.Enabled, 30))
+        Assert.False(Ui(Function() login.fraSystemBusy.Visible))
+        Assert.Contains("Booted PC", Stats("SELECT requesttype FROM surfstats WHERE machinename = @0", Environment.MachineName))
+    End Sub
+
+    <Fact>
+    Public Sub AddedTimeIsLoggedWithItsMinutes()
+        Const count As String = "SELECT COUNT(*) FROM surfstats WHERE requesttype = 'AddTime' AND timevalue = 15"
+        Dim before As Integer = CInt(Stats(count)(0))
+        EnterPin("15JB")
+        EndSession()
+        Assert.Equal(before + 1, CInt(Stats(count)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub SendReqMakesThisMachinesPasswordTheAdminPinElseTheDefault()
+        Stats("DELETE FROM surfpasswords")
+        Stats("INSERT INTO surfpasswords (MACHINEID, PASSWORD) VALUES (@0, @1)", Environment.MachineName, "Kiosk42")
+        Raise(login.Label4, "DoubleClick")
+        Ui(Sub() login.cmdGetPW.PerformClick())
+        Assert.False(Ui(Function() login.cmdGetPW.Visible))
+        Assert.Contains("GET PASSWORD", Stats("SELECT requesttype FROM surfstats WHERE machinename = @0", Environment.MachineName))
+        EnterPin("ADMIN.PIN.PLACEHOLDER")
+        Assert.False(Ui(Function() login.grpAdminControls.Visible))
+        EnterPin("kiosk42")
+        Assert.True(Ui(Function() login.grpAdminControls.Visible))
+
+        Stats("DELETE FROM surfpasswords")
+        Raise(login.Label4, "DoubleClick")
+        Ui(Sub() login.cmdGetPW.PerformClick())
+        EnterPin("ADMIN.PIN.PLACEHOLDER")
+        Assert.True(Ui(Function() login.grpAdminControls.Visible))
+        EnterPin("")
+    End Sub
+
+    <Fact>
+    Public Sub TimeIsStillAddedWithTheDatabaseStopped()
+        Assert.True(WaitFor(Function() Not login.tmWaitSplash.Enabled, 30))
+        StopDatabase()
+        Try
+            EnterPin("15PP")
+            Assert.InRange(Remaining(), TimeSpan.Parse("00:14:55"), TimeSpan.Parse("00:15:00"))
+            Assert.True(Ui(Function() Timer().Visible))
+        Finally
+            EndSession()
+            StartDatabase()
+        End Try
+    End Sub
+End Class
