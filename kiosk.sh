@@ -29,7 +29,7 @@ done
 while [ ! -e METER ]; do sleep 0.1; done
 case "${1:-}" in
   test) mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
-          "$top/tests/bin/Debug/net48/KioskControl.Tests.exe" -noshadow ${XUNIT_ARGS:-};;
+          "$top/tests/bin/Debug/net48/KioskControl.Tests.exe" -noshadow ;;
   start)
     mono "$top/stubs/SqlStandIn/bin/Debug/net48/SqlStandIn.exe" stats.db 5252 "$top/src/schema.sql" & pids+=($!)
     until (echo > /dev/tcp/127.0.0.1/5252) 2>/dev/null; do sleep 0.2; done

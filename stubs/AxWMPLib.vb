@@ -28,6 +28,5 @@ Namespace WMPLib
     Public Enum WMPPlayState
         wmppsUndefined
         wmppsStopped
-        wmppsPlaying
     End Enum
 End Namespace

@@ -1,10 +1,5 @@
 Public Class DatabaseTests
-    Private ReadOnly login As frmLogin
-
-    Public Sub New()
-        Kiosk.Start()
-        login = frmLogin.DefInstance
-    End Sub
+    Inherits KioskTest
 
     <Fact>
     Public Sub SplashTickLogsTheBootAndHidesTheBusyPanel()

@@ -11,8 +11,9 @@ Friend Module Kiosk
     Private database As Process
     Private Const statsFile As String = "test-stats.db"
 
-    ' What the meter got and which programs were started while the kiosk started.
-    Public SentAtStart, StartedAtStart As String
+    ' What the meter got, which programs were started and where the two browser panes went
+    ' while the kiosk started.
+    Public SentAtStart, StartedAtStart, PanesAtStart As String
 
     Public Sub Start()
         SyncLock loaded
@@ -24,16 +25,24 @@ Friend Module Kiosk
             meterEnd = New FileStream("METER", FileMode.Open, FileAccess.ReadWrite)
             Dim listen As New Thread(AddressOf ReadMeter) With {.IsBackground = True}
             listen.Start()
-            Dim ui As New Thread(Sub()
-                                     AddHandler Application.Idle, AddressOf FirstIdle
-                                     frmLogin.Main()
-                                 End Sub) With {.IsBackground = True}
-            ui.SetApartmentState(ApartmentState.STA)
-            ui.Start()
-            Assert.True(loaded.Wait(60000), "the login screen did not come up")
+            RunKiosk()
             SentAtStart = SentToMeter(4)
             StartedAtStart = Started()
+            Dim login As frmLogin = frmLogin.DefInstance
+            WaitFor(Function() login.AxWebBrowser2.LocationURL IsNot Nothing)
+            PanesAtStart = Ui(Function() login.AxWebBrowser1.LocationURL & " " & login.AxWebBrowser2.LocationURL)
         End SyncLock
+    End Sub
+
+    ' Runs frmLogin.Main on a UI thread and returns once the login screen is up.
+    Public Sub RunKiosk()
+        Dim ui As New Thread(Sub()
+                                 AddHandler Application.Idle, AddressOf FirstIdle
+                                 frmLogin.Main()
+                             End Sub) With {.IsBackground = True}
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start()
+        Assert.True(loaded.Wait(60000), "the login screen did not come up")
     End Sub
 
     Public Sub StartDatabase()
@@ -105,6 +114,8 @@ Friend Module Kiosk
         Return TimeSpan.Parse(Ui(Function() frmTimer.DefInstance.lblTimeRemaining.Text))
     End Function
 
+    Public Const AdminPin As String = "ADMIN.PIN.PLACEHOLDER"
+
     ' Label4 double-click opens the PIN box; the PIN is typed and Ok pressed.
     Public Sub EnterPin(ByVal pin As String)
         Dim login As frmLogin = frmLogin.DefInstance
@@ -164,11 +175,23 @@ Friend Module Kiosk
         Loop
     End Sub
 
-    ' The programs that the kiosk started since the last look (the program stand-in's record).
-    Public Function Started() As String
-        Thread.Sleep(300)
+    ' The programs that the kiosk started since the last look (the program stand-in's record),
+    ' once the expected number have written their lines.
+    Public Function Started(Optional ByVal expected As Integer = 1) As String
+        SpinWait.SpinUntil(Function() expected = 0 OrElse File.Exists("started.log") AndAlso File.ReadAllLines("started.log").Length >= expected, 5000)
+        Thread.Sleep(200)
         If Not File.Exists("started.log") Then Return ""
         Started = File.ReadAllText("started.log")
         File.Delete("started.log")
     End Function
 End Module
+
+' The base of the test classes: the kiosk started, and its login screen.
+Public MustInherit Class KioskTest
+    Friend ReadOnly login As frmLogin
+
+    Protected Sub New()
+        Kiosk.Start()
+        login = frmLogin.DefInstance
+    End Sub
+End Class
