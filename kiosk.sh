@@ -28,7 +28,7 @@ for program in 'C:\Program' 'C:\boot.exe' 'C:\WINDOWS\explorer.exe' 'C:\WINDOWS\
 done
 while [ ! -e METER ]; do sleep 0.1; done
 case "${1:-}" in
-  test) mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
+  test) mono "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
           "$top/tests/bin/Debug/net48/KioskControl.Tests.exe" -noshadow ;;
   start)
     mono "$top/stubs/SqlStandIn/bin/Debug/net48/SqlStandIn.exe" stats.db 5252 "$top/src/schema.sql" & pids+=($!)
