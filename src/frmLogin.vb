@@ -198,7 +198,7 @@ Friend Class frmLogin
         strPW = UCase(Me.strPassword)
 
         If strPW = "" Then
-            strPW = "ADMIN.PIN.PLACEHOLDER"
+            strPW = UCase(Configuration.ConfigurationManager.AppSettings("adminPin"))
 
         End If
         If strText = "15JB" Then
@@ -316,7 +316,7 @@ Friend Class frmLogin
             strPassword = GetRemotePassword(Me.strClientName)
             System.Windows.Forms.Application.DoEvents()
             If strPassword = "" Then
-                strPassword = "ADMIN.PIN.PLACEHOLDER"
+                strPassword = Configuration.ConfigurationManager.AppSettings("adminPin")
             End If
         Catch e1 As Exception
 
@@ -434,24 +434,28 @@ Friend Class frmLogin
             command.Parameters.AddWithValue("@requesttype", If(strRequestType, ""))
             command.Parameters.AddWithValue("@timevalue", intTimeValue)
             command.ExecuteReader()
-            conODBC.Close()
         Catch ex As Exception
+        Finally
+            conODBC.Close()
         End Try
     End Function
 
     Public Function GetRemotePassword(ByVal strMachineName As String) As String
         Dim command As New SqlClient.SqlCommand
         command.CommandType = CommandType.Text
-        conODBC.Open()
-        command.Connection = conODBC
-        Dim strSQL As String
+        Try
+            conODBC.Open()
+            command.Connection = conODBC
+            Dim strSQL As String
 
-        strSQL = "Insert into surfstats (machinename, requesttype, timevalue, sessiontimestamp) values ("
-        strSQL = strSQL & "@machinename,'GET PASSWORD',0,GETDATE())"
-        command.CommandText = strSQL
-        command.Parameters.AddWithValue("@machinename", If(strMachineName, ""))
-        command.ExecuteReader()
-        conODBC.Close()
+            strSQL = "Insert into surfstats (machinename, requesttype, timevalue, sessiontimestamp) values ("
+            strSQL = strSQL & "@machinename,'GET PASSWORD',0,GETDATE())"
+            command.CommandText = strSQL
+            command.Parameters.AddWithValue("@machinename", If(strMachineName, ""))
+            command.ExecuteReader()
+        Finally
+            conODBC.Close()
+        End Try
 
         Dim strPassword As String
         Try

@@ -11,6 +11,12 @@ Public Class DatabaseTests
     <Fact>
     Public Sub AddedTimeIsLoggedWithItsMinutes()
         Const count As String = "SELECT COUNT(*) FROM surfstats WHERE requesttype = 'AddTime' AND timevalue = 15"
+        ' after an insert that fails, the next one is logged
+        Assert.True(WaitFor(Function() Not login.tmWaitSplash.Enabled, 30))
+        Stats("ALTER TABLE surfstats RENAME TO away")
+        EnterPin("15JB")
+        EndSession()
+        Stats("ALTER TABLE away RENAME TO surfstats")
         Dim before As Integer = CInt(Stats(count)(0))
         EnterPin("15JB")
         EndSession()
@@ -21,11 +27,18 @@ Public Class DatabaseTests
     Public Sub SendReqMakesThisMachinesPasswordTheAdminPinElseTheDefault()
         Stats("DELETE FROM surfpasswords")
         Stats("INSERT INTO surfpasswords (MACHINEID, PASSWORD) VALUES (@0, @1)", Environment.MachineName, "Kiosk42")
+        ' after a request whose log insert fails, the next request gets the password
+        Assert.True(WaitFor(Function() Not login.tmWaitSplash.Enabled, 30))
+        Stats("ALTER TABLE surfstats RENAME TO away")
+        Raise(login.Label4, "DoubleClick")
+        Ui(Sub() login.cmdGetPW.PerformClick())
+        Stats("ALTER TABLE away RENAME TO surfstats")
+        EnterPin("")
         Raise(login.Label4, "DoubleClick")
         Ui(Sub() login.cmdGetPW.PerformClick())
         Assert.False(Ui(Function() login.cmdGetPW.Visible))
         Assert.Contains("GET PASSWORD", Stats("SELECT requesttype FROM surfstats WHERE machinename = @0", Environment.MachineName))
-        EnterPin("ADMIN.PIN.PLACEHOLDER")
+        EnterPin(AdminPin)
         Assert.False(Ui(Function() login.grpAdminControls.Visible))
         EnterPin("kiosk42")
         Assert.True(Ui(Function() login.grpAdminControls.Visible))
@@ -33,7 +46,7 @@ Public Class DatabaseTests
         Stats("DELETE FROM surfpasswords")
         Raise(login.Label4, "DoubleClick")
         Ui(Sub() login.cmdGetPW.PerformClick())
-        EnterPin("ADMIN.PIN.PLACEHOLDER")
+        EnterPin(AdminPin)
         Assert.True(Ui(Function() login.grpAdminControls.Visible))
         EnterPin("")
     End Sub

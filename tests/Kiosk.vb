@@ -114,7 +114,8 @@ Friend Module Kiosk
         Return TimeSpan.Parse(Ui(Function() frmTimer.DefInstance.lblTimeRemaining.Text))
     End Function
 
-    Public Const AdminPin As String = "ADMIN.PIN.PLACEHOLDER"
+    ' The kiosk's default admin PIN: its setting in the tests' config.
+    Public Const AdminPin As String = "Test.Admin.Pin"
 
     ' Label4 double-click opens the PIN box; the PIN is typed and Ok pressed.
     Public Sub EnterPin(ByVal pin As String)
