@@ -287,7 +287,7 @@ Friend Class frmLogin
                 Call AddTime(Val(Trim(Mid(strHexLine, 15, 3))))
             End If
         End If
-        axMSComm1.InBufferSize = 0
+        axMSComm1.InBufferCount = 0
     End Sub
     Private Function getHexString(ByVal strAscii As String) As String
         Dim i As Integer
@@ -298,6 +298,7 @@ Friend Class frmLogin
                 i = i + 3
                 strtemp = "FF"
                 strHexString = strHexString & strtemp.PadLeft(2, "0") & " "
+                If i > Len(strAscii) Then Exit For
             End If
             strtemp = Hex(Mid(strAscii, i, 2))
             strHexString = strHexString & strtemp.PadLeft(2, "0") & " "

@@ -7,7 +7,6 @@ Namespace AxMSCommLib
         Inherits AxStandIn
 
         Public Event OnComm As EventHandler
-        Public Property InBufferSize As Short
 
         Private ReadOnly code As Encoding = Encoding.GetEncoding(CultureInfo.CurrentCulture.TextInfo.ANSICodePage)
         Private ReadOnly received As New List(Of Byte)
@@ -52,6 +51,17 @@ Namespace AxMSCommLib
                     received.Clear()
                 End SyncLock
             End Get
+        End Property
+
+        ' Set to 0, clears what has arrived and not been read.
+        Public WriteOnly Property InBufferCount As Short
+            Set(ByVal value As Short)
+                If value = 0 Then
+                    SyncLock received
+                        received.Clear()
+                    End SyncLock
+                End If
+            End Set
         End Property
 
         ' Waits for bytes while the port is open; OnComm follows on the form's thread, once for
