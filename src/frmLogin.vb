@@ -132,7 +132,7 @@ Friend Class frmLogin
             blnNeedToLaunchIE = False
         End If
 
-        frmTimer.DefInstance.lblTimeRemaining.Text = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lngminutes, CDate(frmTimer.DefInstance.lblTimeRemaining.Text))
+        frmTimer.DefInstance.lblTimeRemaining.Text = DateAdd(Microsoft.VisualBasic.DateInterval.Minute, lngminutes, CDate(frmTimer.DefInstance.lblTimeRemaining.Text)).ToString("HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
         Me.fraSystemBusy.Visible = False
         frmTimer.DefInstance.tmKioskTimer.Enabled = True
 
@@ -165,10 +165,10 @@ Friend Class frmLogin
     End Sub
     Private Sub frmLogin_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Dim Cancel As Short = eventArgs.Cancel
-        UnhookWindowsHookEx(m_hDllKbdHook)
         If blnCanClose = False Then
             eventArgs.Cancel = True
         Else
+            UnhookWindowsHookEx(m_hDllKbdHook)
             eventArgs.Cancel = False
         End If
     End Sub

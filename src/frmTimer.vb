@@ -10,7 +10,7 @@ Friend Class frmTimer
 
     Private Shared m_vb6FormDefInstance As frmTimer
     Private Shared m_InitializingDefInstance As Boolean
-    Dim cnt As Short
+    Dim cnt As Integer
 
 	Public Sub New()
 		MyBase.New()
@@ -104,7 +104,8 @@ Friend Class frmTimer
                 frmLogin.DefInstance.TopMost = True
                 
 				' The loop exits only on a pass that finds no iexplore process, so it waits until
-				' every browser has exited; notepad processes do not keep it going.
+				' every browser has exited, killing one that has not closed within five seconds;
+				' notepad processes do not keep it going.
 				While Keepgoing = True
                     pr = System.Diagnostics.Process.GetProcessesByName("iexplore")
 					If pr.Length > 0 Then
@@ -115,6 +116,7 @@ Friend Class frmTimer
                     pr = System.Diagnostics.Process.GetProcessesByName("iexplore")
                     For Each p In pr
                         p.CloseMainWindow()
+                        If Not p.WaitForExit(5000) Then p.Kill()
                     Next
 
                     pr = System.Diagnostics.Process.GetProcessesByName("notepad")
@@ -173,11 +175,11 @@ Friend Class frmTimer
 		ElseIf lblTimeRemaining.Text < "00:02:00" Then
 			lblWarning.Visible = True
 			' For example, "00:01:30" is parsed and one second removed, giving 00:01:29.
-			lblTimeRemaining.Text = DateAdd(Microsoft.VisualBasic.DateInterval.Second, -1, CDate(lblTimeRemaining.Text))
+			lblTimeRemaining.Text = DateAdd(Microsoft.VisualBasic.DateInterval.Second, -1, CDate(lblTimeRemaining.Text)).ToString("HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
 			
 		Else
 			lblWarning.Visible = False
-			lblTimeRemaining.Text = DateAdd(Microsoft.VisualBasic.DateInterval.Second, -1, CDate(lblTimeRemaining.Text))
+			lblTimeRemaining.Text = DateAdd(Microsoft.VisualBasic.DateInterval.Second, -1, CDate(lblTimeRemaining.Text)).ToString("HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
 			
 		End If
 		

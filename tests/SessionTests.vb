@@ -20,16 +20,32 @@ Public Class SessionTests
         Raise(session.tmKioskTimer, "Tick")
         Assert.Equal("00:01:58", Ui(Function() session.lblTimeRemaining.Text))
         Assert.True(Ui(Function() session.lblWarning.Visible))
+
+        ' a 12-hour culture: the count and a credit still read as the timer compares them
+        Dim culture As Globalization.CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Raise(session.tmKioskTimer, "Tick")
+            Assert.Equal("00:01:57", Ui(Function() session.lblTimeRemaining.Text))
+            EndSession()
+            EnterPin("15EA")
+            Assert.Equal("00:15:00", Ui(Function() session.lblTimeRemaining.Text))
+        Finally
+            Thread.CurrentThread.CurrentCulture = culture
+        End Try
         EndSession()
     End Sub
 
     <Fact>
     Public Sub ExpiryKillsTheListedProgramsAndReturnsToTheLoginScreen()
-        Dim word As String = Path.Combine(Path.GetTempPath(), "winword")
-        File.Copy("/bin/sleep", word, True)
-        Dim program As Process = Process.Start(word, "60")
-        EndSession()
-        Assert.True(program.WaitForExit(5000))
+        ' Word, and a browser that does not close when asked
+        Dim programs As New List(Of Process)
+        For Each program As String() In {({"winword", "/bin/sleep", "30"}), ({"iexplore", "/bin/sh", "-c ""trap '' TERM; sleep 30; exit"""})}
+            File.Copy(program(1), Path.Combine(Path.GetTempPath(), program(0)), True)
+            programs.Add(Process.Start(Path.Combine(Path.GetTempPath(), program(0)), program(2)))
+        Next
+        Post(AddressOf EndSession)
+        Assert.True(programs.All(Function(program) program.WaitForExit(15000)))
         Assert.False(Ui(Function() session.Visible OrElse session.tmKioskTimer.Enabled))
         Assert.True(Ui(Function() login.Visible))
     End Sub
