@@ -1,6 +1,17 @@
 Public Class DatabaseTests
     Inherits KioskTest
 
+    ' Runs work while the kiosk's inserts into surfstats fail, once the boot has been logged.
+    Private Sub WithInsertsFailing(ByVal work As Action)
+        Assert.True(WaitFor(Function() Not login.tmWaitSplash.Enabled, 30))
+        Stats("ALTER TABLE surfstats RENAME TO away")
+        Try
+            work()
+        Finally
+            Stats("ALTER TABLE away RENAME TO surfstats")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SplashTickLogsTheBootAndHidesTheBusyPanel()
         Assert.True(WaitFor(Function() Not login.tmWaitSplash.Enabled, 30))
@@ -12,11 +23,10 @@ Public Class DatabaseTests
     Public Sub AddedTimeIsLoggedWithItsMinutes()
         Const count As String = "SELECT COUNT(*) FROM surfstats WHERE requesttype = 'AddTime' AND timevalue = 15"
         ' after an insert that fails, the next one is logged
-        Assert.True(WaitFor(Function() Not login.tmWaitSplash.Enabled, 30))
-        Stats("ALTER TABLE surfstats RENAME TO away")
-        EnterPin("15JB")
-        EndSession()
-        Stats("ALTER TABLE away RENAME TO surfstats")
+        WithInsertsFailing(Sub()
+                               EnterPin("15JB")
+                               EndSession()
+                           End Sub)
         Dim before As Integer = CInt(Stats(count)(0))
         EnterPin("15JB")
         EndSession()
@@ -28,11 +38,10 @@ Public Class DatabaseTests
         Stats("DELETE FROM surfpasswords")
         Stats("INSERT INTO surfpasswords (MACHINEID, PASSWORD) VALUES (@0, @1)", Environment.MachineName, "Kiosk42")
         ' after a request whose log insert fails, the next request gets the password
-        Assert.True(WaitFor(Function() Not login.tmWaitSplash.Enabled, 30))
-        Stats("ALTER TABLE surfstats RENAME TO away")
-        Raise(login.Label4, "DoubleClick")
-        Ui(Sub() login.cmdGetPW.PerformClick())
-        Stats("ALTER TABLE away RENAME TO surfstats")
+        WithInsertsFailing(Sub()
+                               Raise(login.Label4, "DoubleClick")
+                               Ui(Sub() login.cmdGetPW.PerformClick())
+                           End Sub)
         EnterPin("")
         Raise(login.Label4, "DoubleClick")
         Ui(Sub() login.cmdGetPW.PerformClick())
