@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Imports Microsoft.win32
+Imports Microsoft.Win32
 ''' <summary>
 ''' Session window that counts down paid time, launches the kiosk applications and hands control
 ''' back to frmLogin at expiry.
@@ -63,11 +63,10 @@ Friend Class frmTimer
 	
 	Private Sub lblTimeRemaining_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblTimeRemaining.Click
 		
-		Dim Result As Short
-        Result = MsgBox("You are about to log out of your session. " & Chr(13) & Chr(10) & "If you logout, your remaining time" & Chr(13) & Chr(10) & "will be lost." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Are you sure?", 36, "End Session - Warning")
+		Dim Result As MsgBoxResult
+        Result = MsgBox("You are about to log out of your session. " & vbCrLf & "If you logout, your remaining time" & vbCrLf & "will be lost." & vbCrLf & vbCrLf & "Are you sure?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "End Session - Warning")
 		
-		' Style 36 is Yes/No plus question icon; 6 is the Yes result.
-		If Result = 6 Then
+		If Result = MsgBoxResult.Yes Then
 			
             frmLogin.DefInstance.axMSComm1.Output = Chr(13) & Chr(10) & Chr(82)
 			' Setting the label just above zero lets the next ticks run the expiry branch.
@@ -188,10 +187,10 @@ Friend Class frmTimer
 	End Sub
 	
 	Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-		Dim Result As Short
-        Result = MsgBox("Are you sure you want to logout?  If you do log out, you will lose any remaining time.", 36, "Confirm Log Out")
+		Dim Result As MsgBoxResult
+        Result = MsgBox("Are you sure you want to logout?  If you do log out, you will lose any remaining time.", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Confirm Log Out")
 		
-		If Result = 6 Then
+		If Result = MsgBoxResult.Yes Then
 			
             frmLogin.DefInstance.axMSComm1.Output = Chr(13) & Chr(10) & "" & Chr(18)
 			lblTimeRemaining.Text = "LOGOUT"
@@ -201,8 +200,7 @@ Friend Class frmTimer
 	
 	Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 		Dim Blah As Double
-        ' Window style 3 opens the browser maximized with focus.
-        Blah = Shell("C:\Program Files\Internet Explorer\Iexplore.exe", 3)
+        Blah = Shell("C:\Program Files\Internet Explorer\Iexplore.exe", AppWinStyle.MaximizedFocus)
 		
 	End Sub
 	
@@ -229,7 +227,7 @@ Friend Class frmTimer
             Else
 
                 ' Only this handler disables both Office buttons when neither suite is found.
-                MsgBox("No Office Applications cound be found on this Workstation.", 48, "No Office")
+                MsgBox("No Office Applications cound be found on this Workstation.", MsgBoxStyle.Exclamation, "No Office")
                 cmdWord.Enabled = False
                 cmdExcel.Enabled = False
             End If
@@ -259,13 +257,13 @@ Friend Class frmTimer
 	End Sub
 	
 	Private Sub DoLogout()
-		Dim Result As Short
-        Result = MsgBox("If you logout you will lose any remaining time you have. Unfortunately, no refunds can be given for lost time / part credits. Do you want to continue?", 52, "Logout Warning")
-		If Result = 6 Then
+		Dim Result As MsgBoxResult
+        Result = MsgBox("If you logout you will lose any remaining time you have. Unfortunately, no refunds can be given for lost time / part credits. Do you want to continue?", MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, "Logout Warning")
+		If Result = MsgBoxResult.Yes Then
 			' Two seconds left means expiry follows within a few ticks.
 			lblTimeRemaining.Text = "00:00:02"
 		Else
-            Result = MsgBox("Logout has been cancelled", 64, "Logout Cancelled")
+            Result = MsgBox("Logout has been cancelled", MsgBoxStyle.Information, "Logout Cancelled")
             frmLogin.DefInstance.axMSComm1.Output = Chr(16) & "R" & Chr(13)
 		End If
 	End Sub
