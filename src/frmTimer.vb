@@ -51,11 +51,9 @@ Friend Class frmTimer
 	End Sub
 	
     Private Sub frmTimer_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' Closing is always cancelled (-1 converts to True), so the user cannot close this window;
-        ' at expiry it is hidden instead.
-        Dim Cancel As Short = eventArgs.Cancel
-		Cancel = -1
-		eventArgs.Cancel = Cancel
+        ' Closing is always cancelled, so the user cannot close this window; at expiry it is hidden
+        ' instead.
+		eventArgs.Cancel = True
 	End Sub
 	
 	Private Sub Label5_DoubleClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label5.DoubleClick
@@ -80,10 +78,8 @@ Friend Class frmTimer
 	
 	Private Sub tmKioskTimer_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tmKioskTimer.Tick
 		
-		Dim Blah As Boolean
 		Dim pr() As System.Diagnostics.Process
 		Dim Keepgoing As Boolean
-		Dim NoIE As Boolean
 		Dim p As System.Diagnostics.Process
 		Keepgoing = True
 		
@@ -199,31 +195,28 @@ Friend Class frmTimer
 	End Sub
 	
 	Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-		Dim Blah As Double
-        Blah = Shell("C:\Program Files\Internet Explorer\Iexplore.exe", AppWinStyle.MaximizedFocus)
+        Shell("C:\Program Files\Internet Explorer\Iexplore.exe", AppWinStyle.MaximizedFocus)
 		
 	End Sub
 	
 	Private Sub cmdWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdWord.Click
-		Dim Blah As Double
 		
         ' Dir returns "" when the file is missing; OpenOffice is tried before Word.
         If Dir("C:\Program Files\OpenOffice.org1.1.5\program\soffice.exe") <> "" Then
-            Blah = Shell("C:\Program Files\OpenOffice.org1.1.5\program\soffice.exe -writer", AppWinStyle.NormalFocus)
+            Shell("C:\Program Files\OpenOffice.org1.1.5\program\soffice.exe -writer", AppWinStyle.NormalFocus)
         Else
             If Dir("C:\Program Files\Microsoft Office\OFFICE\winword.exe") <> "" Then
-                Blah = Shell("C:\Program Files\Microsoft Office\OFFICE\winword.exe", AppWinStyle.NormalFocus)
+                Shell("C:\Program Files\Microsoft Office\OFFICE\winword.exe", AppWinStyle.NormalFocus)
             End If
         End If
     End Sub
 	
 	Private Sub cmdExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExcel.Click
-		Dim Blah As Double
         If Dir("C:\Program Files\OpenOffice.org1.1.5\program\soffice.exe") <> "" Then
-            Blah = Shell("C:\Program Files\OpenOffice.org1.1.5\program\soffice.exe -calc", AppWinStyle.NormalFocus)
+            Shell("C:\Program Files\OpenOffice.org1.1.5\program\soffice.exe -calc", AppWinStyle.NormalFocus)
         Else
             If Dir("c:\program files\Microsoft Office\Office\Excel.exe") <> "" Then
-                Blah = Shell("C:\Program Files\Microsoft Office\OFFICE\excel.exe", AppWinStyle.NormalFocus)
+                Shell("C:\Program Files\Microsoft Office\OFFICE\excel.exe", AppWinStyle.NormalFocus)
             Else
 
                 ' Only this handler disables both Office buttons when neither suite is found.
@@ -236,17 +229,12 @@ Friend Class frmTimer
 	
 	Private Sub cmdPartyPoker_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPartyPoker.Click
 		
-        Dim Blah As Double
-
-        Blah = Shell("C:\WINDOWS\system32\wiaacmgr.exe -SelectDevice", AppWinStyle.NormalFocus)
+        Shell("C:\WINDOWS\system32\wiaacmgr.exe -SelectDevice", AppWinStyle.NormalFocus)
         
     End Sub
 	
 	Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 		
-        Dim CurrTime As String
-        Dim RemainTime As String
-
     End Sub
 	
 	Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -263,7 +251,7 @@ Friend Class frmTimer
 			' Two seconds left means expiry follows within a few ticks.
 			lblTimeRemaining.Text = "00:00:02"
 		Else
-            Result = MsgBox("Logout has been cancelled", MsgBoxStyle.Information, "Logout Cancelled")
+            MsgBox("Logout has been cancelled", MsgBoxStyle.Information, "Logout Cancelled")
             frmLogin.DefInstance.axMSComm1.Output = Chr(16) & "R" & Chr(13)
 		End If
 	End Sub
