@@ -68,13 +68,11 @@ Friend Class frmLogin
         End Set
     End Property
     Public Sub MakeNormal(ByRef hwnd As Integer)
-        Dim ret As Integer
-        ret = SetWindowPos(hwnd, -2, _
+        SetWindowPos(hwnd, -2, _
              0, 0, 0, 0, -1)
     End Sub 'MakeNormal
     Public Sub MakeTopMost(ByRef hwnd As Integer)
-        Dim ret As Integer
-        ret = SetWindowPos(hwnd, -1, _
+        SetWindowPos(hwnd, -1, _
              0, 0, 0, 0, -1)
     End Sub 'MakeTopMost
     Private Sub cmdAdd1Min_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
@@ -92,11 +90,9 @@ Friend Class frmLogin
         System.Windows.Forms.Application.DoEvents()
         StartButton(False)
         deskicon(False)
-        Dim dblHandle As Double
-        Dim myProcess As Process
 
         Try
-            dblHandle = Shell("C:\Program Files\Webroot\Washer\wwDisp.exe", AppWinStyle.Hide)
+            Shell("C:\Program Files\Webroot\Washer\wwDisp.exe", AppWinStyle.Hide)
         Catch e As Exception
         End Try
 
@@ -114,8 +110,6 @@ Friend Class frmLogin
 
     End Sub
     Public Sub AddTime(ByVal lngminutes As Integer)
-        Dim myProcess As Process
-
 
         frmLogin.DefInstance.TopMost = False
 
@@ -147,13 +141,8 @@ Friend Class frmLogin
             deskicon(True)
         End If
 
-        Dim intX2 As Integer
-        Dim strInputLine As String
-        Dim strOutputLine As String
-        intX2 = FreeFile()
         strHex = ""
 
-        strInputLine = ""
         System.Windows.Forms.Application.DoEvents()
 
         Try
@@ -164,7 +153,6 @@ Friend Class frmLogin
 
     End Sub
     Private Sub frmLogin_Closing(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        Dim Cancel As Short = eventArgs.Cancel
         If blnCanClose = False Then
             eventArgs.Cancel = True
         Else
@@ -247,12 +235,11 @@ Friend Class frmLogin
     End Sub
 
     Private Sub axMSComm1_OnComm(ByVal sender As Object, ByVal e As System.EventArgs) Handles axMSComm1.OnComm
-        Dim strInputLine, strOutputLine, strCellData, strDemoData As String
-        Dim X1 As Integer, X2 As Long
+        Dim strInputLine, strCellData, strDemoData As String
+        Dim X1 As Integer
         Dim strHexLine As String
         strInputLine = ""
         strHexLine = ""
-        X2 = 0
         strCellData = ""
         strDemoData = ""
 
@@ -263,7 +250,7 @@ Friend Class frmLogin
         If Len(strCellData) > 2 Then
             For X1 = 1 To Len(strCellData)
                 strDemoData = Asc(Mid(strCellData, X1, 1))
-                strInputLine = strInputLine & CStr(strDemoData).PadLeft(2, "0")
+                strInputLine = strInputLine & strDemoData.PadLeft(2, "0")
             Next
         End If
 
@@ -309,8 +296,6 @@ Friend Class frmLogin
 
     Private Sub cmdGetPW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGetPW.Click
         Me.cmdGetPW.Text = "Working..."
-        Dim strPW As String
-        strPW = ""
         System.Windows.Forms.Application.DoEvents()
 
         Try
@@ -329,12 +314,11 @@ Friend Class frmLogin
 
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim lngReturnValue As Long
         Const EWX_LOGOFF As Short = 0
         Const EWX_SHUTDOWN As Short = 1
         Const EWX_REBOOT As Short = 2
         Const EWX_FORCE As Short = 4
-        lngReturnValue = ExitWindowsEx(EWX_LOGOFF, 0)
+        ExitWindowsEx(EWX_LOGOFF, 0)
 
     End Sub
 
