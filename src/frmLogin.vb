@@ -235,22 +235,22 @@ Friend Class frmLogin
     End Sub
 
     Private Sub axMSComm1_OnComm(ByVal sender As Object, ByVal e As System.EventArgs) Handles axMSComm1.OnComm
-        Dim strInputLine, strCellData, strDemoData As String
+        Dim strInputLine, strPortData, strByteCode As String
         Dim X1 As Integer
         Dim strHexLine As String
         strInputLine = ""
         strHexLine = ""
-        strCellData = ""
-        strDemoData = ""
+        strPortData = ""
+        strByteCode = ""
 
 
-        strCellData = axMSComm1.Input()
+        strPortData = axMSComm1.Input()
         For X1 = 1 To 1000
         Next
-        If Len(strCellData) > 2 Then
-            For X1 = 1 To Len(strCellData)
-                strDemoData = Asc(Mid(strCellData, X1, 1))
-                strInputLine = strInputLine & strDemoData.PadLeft(2, "0")
+        If Len(strPortData) > 2 Then
+            For X1 = 1 To Len(strPortData)
+                strByteCode = Asc(Mid(strPortData, X1, 1))
+                strInputLine = strInputLine & strByteCode.PadLeft(2, "0")
             Next
         End If
 
