@@ -85,8 +85,8 @@ Friend Class frmLogin
     Private Sub frmLogin_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Me.MakeTopMost(Me.Handle.ToInt32)
         axMSComm1.PortOpen = True
-        axMSComm1.Output = Chr(16) & Chr(13)
-        axMSComm1.Output = Chr(2) & Chr(13)
+        axMSComm1.Output = Chr(16) & vbCr
+        axMSComm1.Output = Chr(2) & vbCr
         System.Windows.Forms.Application.DoEvents()
         StartButton(False)
         deskicon(False)
@@ -332,8 +332,8 @@ Friend Class frmLogin
 
     Private Sub cmdOpenComPort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOpenComPort.Click
         axMSComm1.PortOpen = True
-        axMSComm1.Output = Chr(16) & Chr(13)
-        axMSComm1.Output = Chr(2) & Chr(13)
+        axMSComm1.Output = Chr(16) & vbCr
+        axMSComm1.Output = Chr(2) & vbCr
         Me.cmdOpenComPort.Visible = False
         Me.cmdCloseComPort.Visible = True
     End Sub
@@ -346,8 +346,8 @@ Friend Class frmLogin
     Private Sub cmdRestoreSettings_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If Me.cmdCloseComPort.Visible = False Then
             axMSComm1.PortOpen = True
-            axMSComm1.Output = Chr(16) & Chr(13)
-            axMSComm1.Output = Chr(2) & Chr(13)
+            axMSComm1.Output = Chr(16) & vbCr
+            axMSComm1.Output = Chr(2) & vbCr
         End If
 
         Me.txtAdminPW.Text = ""
@@ -379,8 +379,8 @@ Friend Class frmLogin
     Private Sub cmdRestoreSettings_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRestoreSettings.Click
         If Me.cmdCloseComPort.Visible = False Then
             axMSComm1.PortOpen = True
-            axMSComm1.Output = Chr(16) & Chr(13)
-            axMSComm1.Output = Chr(2) & Chr(13)
+            axMSComm1.Output = Chr(16) & vbCr
+            axMSComm1.Output = Chr(2) & vbCr
         End If
 
         Me.txtAdminPW.Text = ""
@@ -475,8 +475,8 @@ Friend Class frmLogin
     End Sub
 
     Private Sub tmKickMeter_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmKickMeter.Elapsed
-        axMSComm1.Output = Chr(16) & Chr(13)
-        axMSComm1.Output = Chr(2) & Chr(13)
+        axMSComm1.Output = Chr(16) & vbCr
+        axMSComm1.Output = Chr(2) & vbCr
 
     End Sub
 

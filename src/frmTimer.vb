@@ -66,7 +66,7 @@ Friend Class frmTimer
 		
 		If Result = MsgBoxResult.Yes Then
 			
-            frmLogin.DefInstance.axMSComm1.Output = Chr(13) & Chr(10) & Chr(82)
+            frmLogin.DefInstance.axMSComm1.Output = vbCrLf & Chr(82)
 			' Setting the label just above zero lets the next ticks run the expiry branch.
 			lblTimeRemaining.Text = "00:00:01"
 		End If
@@ -188,7 +188,7 @@ Friend Class frmTimer
 		
 		If Result = MsgBoxResult.Yes Then
 			
-            frmLogin.DefInstance.axMSComm1.Output = Chr(13) & Chr(10) & "" & Chr(18)
+            frmLogin.DefInstance.axMSComm1.Output = vbCrLf & Chr(18)
 			lblTimeRemaining.Text = "LOGOUT"
 		End If
 		
@@ -252,7 +252,7 @@ Friend Class frmTimer
 			lblTimeRemaining.Text = "00:00:02"
 		Else
             MsgBox("Logout has been cancelled", MsgBoxStyle.Information, "Logout Cancelled")
-            frmLogin.DefInstance.axMSComm1.Output = Chr(16) & "R" & Chr(13)
+            frmLogin.DefInstance.axMSComm1.Output = Chr(16) & "R" & vbCr
 		End If
 	End Sub
 	
